@@ -65,11 +65,11 @@ Public Class Form1
     ''' change comes from the button that raised the event.
     ''' </summary>
     Private Sub CheckedStyleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CkLine.CheckedChanged, CKDash.CheckedChanged, CKDot.CheckedChanged, CKDashDot.CheckedChanged, CKDashDotDot.CheckedChanged
-        If sender Is CkLine Then RB.BoxStyle = Main.BoxStyleMode.LineStyle
-        If sender Is CKDash Then RB.BoxStyle = Main.BoxStyleMode.DashStyle
-        If sender Is CKDot Then RB.BoxStyle = Main.BoxStyleMode.DotStyle
-        If sender Is CKDashDot Then RB.BoxStyle = Main.BoxStyleMode.DashDotStyle
-        If sender Is CKDashDotDot Then RB.BoxStyle = Main.BoxStyleMode.DashDotDotStyle
+        If sender Is CkLine Then RB.BoxStyle = Main.BoxStyleMode.Line
+        If sender Is CKDash Then RB.BoxStyle = Main.BoxStyleMode.Dash
+        If sender Is CKDot Then RB.BoxStyle = Main.BoxStyleMode.Dot
+        If sender Is CKDashDot Then RB.BoxStyle = Main.BoxStyleMode.DashDot
+        If sender Is CKDashDotDot Then RB.BoxStyle = Main.BoxStyleMode.DashDotDot
     End Sub
 
     Private Sub LBUrl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LBUrl.LinkClicked
