@@ -40,7 +40,7 @@ Module Helpers
     End Function
 
     ''' <summary>Runs an action that shows a modal MsgBox, closes the box from a timer on this thread and
-    ''' returns its text, or Nothing when no box was shown.</summary>
+    ''' returns its text (Mono's MessageBoxForm keeps it in msgbox_text), or Nothing when no box was shown.</summary>
     Function Dialog(action As Action) As String
         Dim text As String = Nothing
         Using timer As New Timer With {.Interval = 50}
