@@ -4,6 +4,7 @@ Option Strict
 ''' the event arguments, and nothing here subscribes to the events itself.
 ''' </summary>
 Public Class Main
+    Implements IDisposable
 
 #Region " Costanti "
     Private Const R2_NOTXORPEN As Integer = 10  'Set destination to inverse of pen XOR current destination color.
@@ -15,6 +16,7 @@ Public Class Main
     Private Const PS_DASH As Integer = 1    ' The pen as a dashed line ie. "_ _ _".
     Private Const PS_DASHDOT As Integer = 3 ' The pen as an alternating dash-dot line.
     Private Const PS_DASHDOTDOT As Integer = 4  '  The pen as an alternating dash-dot-dot line.
+    Private Const BLACK_PEN As Integer = 7  'The default pen of a device context.
 #End Region
 
 #Region " Dichiarazione Funzioni Bitmap "
@@ -57,6 +59,20 @@ Public Class Main
 
 #Region " Gestione Codici Bloccati "
     Sub New()
+    End Sub
+    ''' <summary>
+    ''' Releases what BoxCreate took: the pen, the device context and the Graphics. The object is then
+    ''' as before BoxCreate.
+    ''' </summary>
+    Sub Dispose() Implements IDisposable.Dispose
+        If BoxCreato Then
+            SelectObject(RiquadroHdcBox, GetStockObject(BLACK_PEN))
+            DeleteObject(RiquadroPennaTempBox)
+            RiquadroDisegnatoreBox.ReleaseHdc(RiquadroHdcBox)
+            RiquadroDisegnatoreBox.Dispose()
+            BoxCreato = False
+            Disegna = False
+        End If
     End Sub
 #End Region
 
@@ -196,9 +212,9 @@ Public Class Main
                 ' The outline is erased with the old pen before the pens are swapped. A dotted
                 ' erase over a dashed outline would not cancel.
                 If Disegna Then Rectangle(RiquadroHdcBox, StMouseX, StMouseY, MouseX, MouseY)
-                DeleteObject(RiquadroPennaTempBox)
+                ' The old pen can be deleted only once the new one has replaced it in the device context.
                 RiquadroPennaTempBox = CreatePen(RiquadroPennaStile, 1, 0)
-                SelectObject(RiquadroHdcBox, RiquadroPennaTempBox)
+                DeleteObject(SelectObject(RiquadroHdcBox, RiquadroPennaTempBox))
                 If Disegna Then Rectangle(RiquadroHdcBox, StMouseX, StMouseY, MouseX, MouseY)
             End If
         End Set
@@ -279,7 +295,7 @@ Public Class Main
 
         '1.      If not BoxCreato Then
         If PassWord = PassWordVerification Then
-            ' The device context is taken once and kept for the life of this object. Drawing
+            ' The device context is taken once and kept until Dispose. Drawing
             ' outside BoxPaint all goes through RiquadroHdcBox, with the pen, mode and brush
             ' selected here.
             If Not BoxCreato Then

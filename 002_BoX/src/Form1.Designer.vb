@@ -6,6 +6,7 @@ Partial Class Form1
     'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            RB.Dispose()
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
