@@ -37,9 +37,9 @@ Public Class Main
     Private Disegna As Boolean  'If True Draw Rectangle
     Private BoxCreato As Boolean    'If False No Box Has been cretate
     Private RiquadroPennaStile As Integer = PS_DOT  'Style of Box, PS_xxx
-    Private RiquadroPennaTempBox As Integer 'Tempolary Pen
-    Private RiquadroPennaBox As Integer 'Pen
-    Private RiquadroOggettoBox As Integer   'Pen Style
+    Private RiquadroPennaBox As Integer 'Pen of Box, from CreatePen
+    Private RiquadroModoPrecedenteBox As Integer 'Draw mode that SetROP2 replaced
+    Private RiquadroOggettoBox As Integer   'Object that SelectObject replaced
     Private MouseX As Integer   'Mouse > X coordinate
     Private MouseY As Integer   'Mouse > Y coordinate
     Private StMouseX As Integer 'MouseX when Start
@@ -67,7 +67,7 @@ Public Class Main
     Sub Dispose() Implements IDisposable.Dispose
         If BoxCreato Then
             SelectObject(RiquadroHdcBox, GetStockObject(BLACK_PEN))
-            DeleteObject(RiquadroPennaTempBox)
+            DeleteObject(RiquadroPennaBox)
             RiquadroDisegnatoreBox.ReleaseHdc(RiquadroHdcBox)
             RiquadroDisegnatoreBox.Dispose()
             BoxCreato = False
@@ -213,8 +213,8 @@ Public Class Main
                 ' erase over a dashed outline would not cancel.
                 If Disegna Then Rectangle(RiquadroHdcBox, StMouseX, StMouseY, MouseX, MouseY)
                 ' The old pen can be deleted only once the new one has replaced it in the device context.
-                RiquadroPennaTempBox = CreatePen(RiquadroPennaStile, 1, 0)
-                DeleteObject(SelectObject(RiquadroHdcBox, RiquadroPennaTempBox))
+                RiquadroPennaBox = CreatePen(RiquadroPennaStile, 1, 0)
+                DeleteObject(SelectObject(RiquadroHdcBox, RiquadroPennaBox))
                 If Disegna Then Rectangle(RiquadroHdcBox, StMouseX, StMouseY, MouseX, MouseY)
             End If
         End Set
@@ -268,8 +268,8 @@ Public Class Main
             ' A repaint of the picture box wipes the outline. It is drawn once on the paint
             ' device context with the same pen, mode and brush as in BoxCreate.
             hdc = e.Graphics.GetHdc()
-            RiquadroOggettoBox = SelectObject(hdc, RiquadroPennaTempBox)
-            RiquadroPennaBox = SetROP2(hdc, R2_NOTXORPEN)
+            RiquadroOggettoBox = SelectObject(hdc, RiquadroPennaBox)
+            RiquadroModoPrecedenteBox = SetROP2(hdc, R2_NOTXORPEN)
             RiquadroOggettoBox = SelectObject(hdc, GetStockObject(NULL_BRUSH))
             Rectangle(hdc, StMouseX, StMouseY, MouseX, MouseY)
             e.Graphics.ReleaseHdc(hdc)
@@ -306,12 +306,12 @@ Public Class Main
                 '        - Prendiamo sul disegnatore la sua Graphics.HDC ovvero  il suo strumento di disegno che è dentro di lui
                 RiquadroHdcBox = RiquadroDisegnatoreBox.GetHdc
                 '        - Assegnazione delle penne al Graphic.HDC per la disegnatura
-                RiquadroPennaTempBox = CreatePen(RiquadroPennaStile, 1, 0)
-                RiquadroOggettoBox = SelectObject(RiquadroHdcBox, RiquadroPennaTempBox)
+                RiquadroPennaBox = CreatePen(RiquadroPennaStile, 1, 0)
+                RiquadroOggettoBox = SelectObject(RiquadroHdcBox, RiquadroPennaBox)
                 ' With R2_NOTXORPEN and a black pen (colour 0), each pixel under the line
                 ' becomes its own inverse. Drawing the same rectangle a second time therefore
                 ' restores the picture, and every erase in this class depends on that.
-                RiquadroPennaBox = SetROP2(RiquadroHdcBox, R2_NOTXORPEN)
+                RiquadroModoPrecedenteBox = SetROP2(RiquadroHdcBox, R2_NOTXORPEN)
                 ' The null brush leaves the inside unfilled, so only the outline is inverted.
                 RiquadroOggettoBox = SelectObject(RiquadroHdcBox, GetStockObject(NULL_BRUSH))
                 '        - Assegnamento della varibile Creator a True per la variabile BoxCreato
