@@ -56,8 +56,8 @@ Public Class Form1
     End Sub
 
     Private Sub PulsMeasure_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PulsMeasure.Click
-        ' Chr(13) puts each value on its own line.
-        MsgBox("Pos X = " & RB.BoxBound.X & Chr(13) & "Pos Y = " & RB.BoxBound.Y & Chr(13) & "Width = " & RB.BoxBound.Width & Chr(13) & "Height = " & RB.BoxBound.Height)
+        ' vbCr puts each value on its own line.
+        MsgBox("Pos X = " & RB.BoxBound.X & vbCr & "Pos Y = " & RB.BoxBound.Y & vbCr & "Width = " & RB.BoxBound.Width & vbCr & "Height = " & RB.BoxBound.Height)
     End Sub
 
     ''' <summary>
